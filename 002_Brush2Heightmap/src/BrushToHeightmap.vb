@@ -144,6 +144,10 @@ Public Class BrushToHeightmap
         If (SaveBmpDlg.ShowDialog() = Windows.Forms.DialogResult.OK) Then pbVisMap.Image.Save(SaveBmpDlg.FileName, System.Drawing.Imaging.ImageFormat.Png)
     End Sub
 
+    Private Sub btnSaveTexMap_Click(sender As System.Object, e As System.EventArgs) Handles btnSaveTexMap.Click
+        If (SaveBmpDlg.ShowDialog() = Windows.Forms.DialogResult.OK) Then pbTexMap.Image.Save(SaveBmpDlg.FileName, System.Drawing.Imaging.ImageFormat.Png)
+    End Sub
+
     Public Function GetColor(ByVal num As Byte) As Color
         ' Shifted by one so texture index 0 does not come out black like the background. Index
         ' bits are spread across blue, green and red from the high bit down, so index 0 gives
