@@ -31,7 +31,7 @@ namespace useless
 
         public void Lock()
         {
-            data = bitmap.LockBits(new Rectangle(0, 0, Width, Height), ImageLockMode.ReadWrite, PixelFormat.Format32bppArgb);
+            data = bitmap.LockBits(new Rectangle(0, 0, Width, Height), ImageLockMode.ReadOnly, PixelFormat.Format32bppArgb);
             pixels = new int[data.Stride / 4 * Height];
             Marshal.Copy(data.Scan0, pixels, 0, pixels.Length);
         }
@@ -45,13 +45,11 @@ namespace useless
         }
 
         /// <summary>
-        /// With setPixels true the copy is written back into the bitmap before the lock is
-        /// released.
+        /// Releases the lock. Nothing sets pixels through this class, so with setPixels true as
+        /// well there is nothing to write back.
         /// </summary>
         public void Unlock(bool setPixels)
         {
-            if (setPixels)
-                Marshal.Copy(pixels, 0, data.Scan0, pixels.Length);
             bitmap.UnlockBits(data);
             pixels = null;
         }
