@@ -16,6 +16,7 @@ namespace useless.Tests
         private readonly string dir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName());
         private readonly Form1 form = new Form1();
         private readonly System.Windows.Forms.Timer answerer = new System.Windows.Forms.Timer { Interval = 50 };
+        private string answerPath;
         private bool answered;
 
         public Form1Tests()
@@ -25,6 +26,7 @@ namespace useless.Tests
             Directory.CreateDirectory(Path.Combine(dir, "images"));
             form.OpenBmpDlg.InitialDirectory = dir;
             form.SaveObjDlg.InitialDirectory = dir;
+            answerer.Tick += AnswerDialog;
             form.Show();
         }
 
@@ -41,26 +43,25 @@ namespace useless.Tests
         /// </summary>
         private void Answer(string path)
         {
+            answerPath = path;
             answered = false;
-            EventHandler tick = null;
-            tick = (s, e) =>
-            {
-                foreach (Form dialog in Application.OpenForms.Cast<Form>().Where(f => f.Visible).ToArray())
-                {
-                    var nameBox = Descendants(dialog).OfType<ComboBox>().FirstOrDefault(c => c.DropDownStyle == ComboBoxStyle.DropDown);
-                    var accept = Descendants(dialog).OfType<Button>().FirstOrDefault(b => b.Text == "Open" || b.Text == "Save");
-                    if (nameBox == null || accept == null)
-                        continue;
-                    answerer.Stop();
-                    answerer.Tick -= tick;
-                    nameBox.Text = path;
-                    accept.PerformClick();
-                    answered = true;
-                    return;
-                }
-            };
-            answerer.Tick += tick;
             answerer.Start();
+        }
+
+        private void AnswerDialog(object sender, EventArgs e)
+        {
+            foreach (Form dialog in Application.OpenForms.Cast<Form>().Where(f => f.Visible).ToArray())
+            {
+                var nameBox = Descendants(dialog).OfType<ComboBox>().FirstOrDefault(c => c.DropDownStyle == ComboBoxStyle.DropDown);
+                var accept = Descendants(dialog).OfType<Button>().FirstOrDefault(b => b.Text == "Open" || b.Text == "Save");
+                if (nameBox == null || accept == null)
+                    continue;
+                answerer.Stop();
+                nameBox.Text = answerPath;
+                accept.PerformClick();
+                answered = true;
+                return;
+            }
         }
 
         private static Control[] Descendants(Control parent)

@@ -69,7 +69,7 @@ Public Class DrawingTests
         Assert.Equal(63.75F, window.TransformRange(128, 0, 512))
 
         Dim min, max As Vector
-        window.GetBoundingBox(T3D.FromFile(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "level.t3d")).FindActor("Ramp"), min, max)
+        window.GetBoundingBox(T3D.FromFile(T3DTests.LevelPath).FindActor("Ramp"), min, max)
         Assert.Equal(New Vector(0, 0, 0), min)
         Assert.Equal(New Vector(256, 256, 192), max)
     End Sub

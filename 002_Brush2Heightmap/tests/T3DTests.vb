@@ -1,7 +1,7 @@
 Imports System.Linq
 
 Public Class T3DTests
-    Private Shared ReadOnly levelPath As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "level.t3d")
+    Friend Shared ReadOnly LevelPath As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "level.t3d")
 
     Private Const DoorText As String =
         "; Begin Actor Class=Hidden Name=Commented" & vbCrLf &
@@ -38,7 +38,7 @@ Public Class T3DTests
 
     <Fact>
     Public Sub ModuleCallsAnswerFromTheParsedActors()
-        Dim level = T3D.FromFile(levelPath)
+        Dim level = T3D.FromFile(LevelPath)
         Dim info = level.FindActor("levelinfo0")
 
         Assert.Equal("LevelInfo", info.Class)
@@ -75,7 +75,7 @@ Public Class T3DTests
 
     <Fact>
     Public Sub ToFileWritesWhatParsingReadsBack()
-        Dim level = T3D.FromFile(levelPath)
+        Dim level = T3D.FromFile(LevelPath)
         level.ParseString(DoorText)
         Dim copy = Path.GetTempFileName()
         Try

@@ -11,7 +11,6 @@ Public Class WindowTests
     Implements IDisposable
 
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-    Private ReadOnly levelPath As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "level.t3d")
     Private WithEvents answerer As New Timer With {.Interval = 50}
     Private answerPath As String
 
@@ -58,7 +57,7 @@ Public Class WindowTests
         Dim main As New Form1()
         main.OpenFileDialog1.InitialDirectory = dir
         main.Show()
-        Answer(levelPath)
+        Answer(T3DTests.LevelPath)
         main.OpenFileToolStripMenuItem.PerformClick()
         Return main
     End Function
@@ -66,7 +65,7 @@ Public Class WindowTests
     Private Function RenderRamp() As BrushToHeightmap
         Dim window As New BrushToHeightmap()
         window.SaveBmpDlg.InitialDirectory = dir
-        window.ShowForBrush(T3D.FromFile(levelPath).FindActor("Ramp"))
+        window.ShowForBrush(T3D.FromFile(T3DTests.LevelPath).FindActor("Ramp"))
         window.btnRender.PerformClick()
         Return window
     End Function
@@ -94,7 +93,7 @@ Public Class WindowTests
 
     <Fact>
     Public Sub OpenClipboardListsTheBrushesOfTheCopiedText()
-        Clipboard.SetText(File.ReadAllText(levelPath).Replace("Name=Floor", "Name=Base"))
+        Clipboard.SetText(File.ReadAllText(T3DTests.LevelPath).Replace("Name=Floor", "Name=Base"))
         Dim main As New Form1()
         main.Show()
         main.OpenClipboardToolStripMenuItem.PerformClick()
@@ -125,7 +124,7 @@ Public Class WindowTests
     <Fact>
     Public Sub RenderUpperSurfacesWithinTheTransformRange()
         Dim window As New BrushToHeightmap()
-        window.ShowForBrush(T3D.FromFile(levelPath).FindActor("Ramp"))
+        window.ShowForBrush(T3D.FromFile(T3DTests.LevelPath).FindActor("Ramp"))
         window.rbUpperSurfs.Checked = True
         window.rbRangeTransform.Checked = True
         window.nuRangeMin.Value = -192
