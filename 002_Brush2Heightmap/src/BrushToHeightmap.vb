@@ -38,12 +38,12 @@ Public Class BrushToHeightmap
     End Function
 
     Private Sub btnRender_Click(sender As System.Object, e As System.EventArgs) Handles btnRender.Click
-        Dim tex As New Dictionary(Of String, Byte)()
+        Dim tex As New Dictionary(Of String, Integer)()
         Dim num As Integer = 0
         For Each p In brush.Model.PolyList
             ' Indices follow the order in which textures first appear.
             If (Not tex.ContainsKey(p.Texture)) Then
-                tex.Add(p.Texture, CByte(num))
+                tex.Add(p.Texture, num)
                 num += 1
             End If
         Next
@@ -100,6 +100,10 @@ Public Class BrushToHeightmap
         bmp.Unlock(True)
         vbmp.Unlock(True)
         tbmp.Unlock(True)
+        ' The maps of the previous render are released as the new ones replace them.
+        If pbHeightMap.Image IsNot Nothing Then pbHeightMap.Image.Dispose()
+        If pbVisMap.Image IsNot Nothing Then pbVisMap.Image.Dispose()
+        If pbTexMap.Image IsNot Nothing Then pbTexMap.Image.Dispose()
         pbHeightMap.Image = out
         pbVisMap.Image = vis
         pbTexMap.Image = texOut
@@ -137,21 +141,21 @@ Public Class BrushToHeightmap
     End Sub
 
     Private Sub btnSaveHeightmap_Click(sender As System.Object, e As System.EventArgs) Handles btnSaveHeightmap.Click
-        If (SaveBmpDlg.ShowDialog() = Windows.Forms.DialogResult.OK) Then pbHeightMap.Image.Save(SaveBmpDlg.FileName, System.Drawing.Imaging.ImageFormat.Png)
+        If (pbHeightMap.Image IsNot Nothing AndAlso SaveBmpDlg.ShowDialog() = Windows.Forms.DialogResult.OK) Then pbHeightMap.Image.Save(SaveBmpDlg.FileName, System.Drawing.Imaging.ImageFormat.Png)
     End Sub
 
     Private Sub btnSaveVismap_Click(sender As System.Object, e As System.EventArgs) Handles btnSaveVismap.Click
-        If (SaveBmpDlg.ShowDialog() = Windows.Forms.DialogResult.OK) Then pbVisMap.Image.Save(SaveBmpDlg.FileName, System.Drawing.Imaging.ImageFormat.Png)
+        If (pbVisMap.Image IsNot Nothing AndAlso SaveBmpDlg.ShowDialog() = Windows.Forms.DialogResult.OK) Then pbVisMap.Image.Save(SaveBmpDlg.FileName, System.Drawing.Imaging.ImageFormat.Png)
     End Sub
 
     Private Sub btnSaveTexMap_Click(sender As System.Object, e As System.EventArgs) Handles btnSaveTexMap.Click
-        If (SaveBmpDlg.ShowDialog() = Windows.Forms.DialogResult.OK) Then pbTexMap.Image.Save(SaveBmpDlg.FileName, System.Drawing.Imaging.ImageFormat.Png)
+        If (pbTexMap.Image IsNot Nothing AndAlso SaveBmpDlg.ShowDialog() = Windows.Forms.DialogResult.OK) Then pbTexMap.Image.Save(SaveBmpDlg.FileName, System.Drawing.Imaging.ImageFormat.Png)
     End Sub
 
-    Public Function GetColor(ByVal num As Byte) As Color
+    Public Function GetColor(ByVal num As Integer) As Color
         ' Shifted by one so texture index 0 does not come out black like the background. Index
         ' bits are spread across blue, green and red from the high bit down, so index 0 gives
-        ' &HFF000080.
+        ' &HFF000080. Only eight bits are used, so the last allowed index, 255, is black too.
         num += 1
         Dim c As Integer = &HFF000000
         If ((num And 1) = 1) Then c = c Or &H80

@@ -46,13 +46,13 @@ Module DrawingUtils
         End If
     End Function
     ''' <summary>
-    ''' Clamping comes first because CByte throws outside 0 to 255. Within range it rounds, so 254.6
-    ''' gives 255.
+    ''' Clamping comes first because CByte throws outside 0 to 255, and on NaN, which gives 0.
+    ''' Within range it rounds, so 254.6 gives 255.
     ''' </summary>
     Public Function ClipByte(ByVal num As Single) As Byte
         If num > 255 Then
             Return 255
-        ElseIf num < 0 Then
+        ElseIf num < 0 OrElse Single.IsNaN(num) Then
             Return 0
         Else
             Return CByte(num)
@@ -98,8 +98,10 @@ Module DrawingUtils
         endy = Math.Min(endy, bmp.Height - 1)
 
         ' This is the shared denominator of the barycentric weights. It depends only on the
-        ' vertices, so it is computed once.
+        ' vertices, so it is computed once. It is zero when the vertices are in a line, and such a
+        ' triangle covers no area, so nothing is drawn.
         Dim det As Double = (B.Y - C.Y) * (A.X - C.X) + (C.X - B.X) * (A.Y - C.Y)
+        If det = 0 Then Return
         For x As Integer = startx To endx
             For y As Integer = starty To endy
                 If InsideTriangle(A, B, C, New PointF(x, y)) Then

@@ -292,61 +292,61 @@ Public Module GlobalStuff
         ''' Actor line is read.
         ''' </summary>
         Public Sub ParseStream(ByVal stream As IO.Stream)
-            Dim sr As New IO.StreamReader(stream)
-            Dim line, lineLower As String
-            Dim actor As Actor = Nothing
-            Dim poly As Polygon = Nothing
-            Do
-                line = sr.ReadLine.Trim
-                lineLower = line.ToLower
+            Using sr As New IO.StreamReader(stream)
+                Dim line, lineLower As String
+                Dim actor As Actor = Nothing
+                Dim poly As Polygon = Nothing
+                Do Until sr.EndOfStream
+                    line = sr.ReadLine.Trim
+                    lineLower = line.ToLower
 
-                If line.StartsWith(";") Then
-                    'Comment, ignore this line
-                ElseIf lineLower.StartsWith("begin actor") Then
-                    actor = New Actor
-                    ' Class is read up to the next space, while Name runs to the end of the line.
-                    actor.AddProperty("Class", GetStringAfter(line, "class=", " "c))
-                    actor.AddProperty("Name", GetStringAfter(line, "name="))
-                ElseIf LineIsAProperty(line) AndAlso actor IsNot Nothing Then
-                    actor.AddProperty(line.Substring(0, line.IndexOf("="c)), GetStringAfter(line, "="))
-                ElseIf lineLower = "end actor" Then
-                    If actor Is Nothing Then HandleError("Parse error: 'End Actor' used before 'Begin Actor'") : Continue Do
+                    If line.StartsWith(";") Then
+                        'Comment, ignore this line
+                    ElseIf lineLower.StartsWith("begin actor") Then
+                        actor = New Actor
+                        ' Class is read up to the next space, while Name runs to the end of the line.
+                        actor.AddProperty("Class", GetStringAfter(line, "class=", " "c))
+                        actor.AddProperty("Name", GetStringAfter(line, "name="))
+                    ElseIf LineIsAProperty(line) AndAlso actor IsNot Nothing Then
+                        actor.AddProperty(line.Substring(0, line.IndexOf("="c)), GetStringAfter(line, "="))
+                    ElseIf lineLower = "end actor" Then
+                        If actor Is Nothing Then HandleError("Parse error: 'End Actor' used before 'Begin Actor'") : Continue Do
 
-                    ActorList.Add(actor)
-                    actor = Nothing
-                ElseIf actor IsNot Nothing AndAlso lineLower.StartsWith("begin brush") Then
-                    Dim brushName As String = GetStringAfter(line, "Name=")
-                    actor.Model = New Model()
-                    actor.Model.Name = brushName
-                ElseIf actor IsNot Nothing AndAlso actor.Model IsNot Nothing AndAlso lineLower.StartsWith("begin polygon") Then
-                    poly = New Polygon()
-                    If lineLower.Contains("texture=") Then poly.Texture = GetStringAfter(line, "Texture=", " "c)
-                    ' The text is converted to Long implicitly, so a non-numeric value throws
-                    ' InvalidCastException.
-                    If lineLower.Contains("flags=") Then poly.Flags = GetStringAfter(line, "Flags=", " "c)
-                    If lineLower.Contains("item=") Then poly.Item = GetStringAfter(line, "Item=", " "c)
-                    If lineLower.Contains("link=") Then poly.Link = GetStringAfter(line, "Link=", " "c)
-                ElseIf poly IsNot Nothing AndAlso lineLower.StartsWith("origin") Then
-                    poly.Origin = ExtractVertexFromLine(line)
-                ElseIf poly IsNot Nothing AndAlso lineLower.StartsWith("normal") Then
-                    poly.Normal = ExtractVertexFromLine(line)
-                ElseIf poly IsNot Nothing AndAlso lineLower.StartsWith("textureu") Then
-                    poly.TextureU = ExtractVertexFromLine(line)
-                ElseIf poly IsNot Nothing AndAlso lineLower.StartsWith("texturev") Then
-                    poly.TextureV = ExtractVertexFromLine(line)
-                ElseIf poly IsNot Nothing AndAlso lineLower.StartsWith("pan") Then
-                    ' Reads from the lower-cased line, so "U=" and "u=" both match. The V value
-                    ' runs to the end of the line.
-                    poly.UPan = CShort(GetStringAfter(lineLower, "u=", " "c))
-                    poly.VPan = CShort(GetStringAfter(lineLower, "v="))
-                ElseIf poly IsNot Nothing AndAlso lineLower.StartsWith("vertex") Then
-                    poly.VertList.Add(ExtractVertexFromLine(line))
-                ElseIf poly IsNot Nothing And lineLower.StartsWith("end polygon") Then
-                    actor.Model.PolyList.Add(poly)
-                    poly = Nothing
-                End If
-            Loop Until sr.EndOfStream
-            sr.Dispose()
+                        ActorList.Add(actor)
+                        actor = Nothing
+                    ElseIf actor IsNot Nothing AndAlso lineLower.StartsWith("begin brush") Then
+                        Dim brushName As String = GetStringAfter(line, "Name=")
+                        actor.Model = New Model()
+                        actor.Model.Name = brushName
+                    ElseIf actor IsNot Nothing AndAlso actor.Model IsNot Nothing AndAlso lineLower.StartsWith("begin polygon") Then
+                        poly = New Polygon()
+                        If lineLower.Contains("texture=") Then poly.Texture = GetStringAfter(line, "Texture=", " "c)
+                        ' The text is converted to Long implicitly, so a non-numeric value throws
+                        ' InvalidCastException.
+                        If lineLower.Contains("flags=") Then poly.Flags = GetStringAfter(line, "Flags=", " "c)
+                        If lineLower.Contains("item=") Then poly.Item = GetStringAfter(line, "Item=", " "c)
+                        If lineLower.Contains("link=") Then poly.Link = GetStringAfter(line, "Link=", " "c)
+                    ElseIf poly IsNot Nothing AndAlso lineLower.StartsWith("origin") Then
+                        poly.Origin = ExtractVertexFromLine(line)
+                    ElseIf poly IsNot Nothing AndAlso lineLower.StartsWith("normal") Then
+                        poly.Normal = ExtractVertexFromLine(line)
+                    ElseIf poly IsNot Nothing AndAlso lineLower.StartsWith("textureu") Then
+                        poly.TextureU = ExtractVertexFromLine(line)
+                    ElseIf poly IsNot Nothing AndAlso lineLower.StartsWith("texturev") Then
+                        poly.TextureV = ExtractVertexFromLine(line)
+                    ElseIf poly IsNot Nothing AndAlso lineLower.StartsWith("pan") Then
+                        ' Reads from the lower-cased line, so "U=" and "u=" both match. The V value
+                        ' runs to the end of the line.
+                        poly.UPan = CShort(GetStringAfter(lineLower, "u=", " "c))
+                        poly.VPan = CShort(GetStringAfter(lineLower, "v="))
+                    ElseIf poly IsNot Nothing AndAlso lineLower.StartsWith("vertex") Then
+                        poly.VertList.Add(ExtractVertexFromLine(line))
+                    ElseIf poly IsNot Nothing And lineLower.StartsWith("end polygon") Then
+                        actor.Model.PolyList.Add(poly)
+                        poly = Nothing
+                    End If
+                Loop
+            End Using
         End Sub
 
         Public Shared Function FromFile(ByVal file As String) As T3D
@@ -429,11 +429,12 @@ Public Module GlobalStuff
                     sw.WriteLine(Space(indent) + "Begin PolyList")
                     indent += 4
                     For Each poly As Polygon In actor.Model.PolyList
-                        ' Flags is always written. Texture and Item are written only when they are
-                        ' non-empty.
+                        ' Flags is always written. Texture, Item and Link are written only when they
+                        ' are non-empty.
                         sw.Write(Space(indent) + "Begin Polygon Flags=" + CStr(poly.Flags))
                         If poly.Texture <> "" Then sw.Write(" Texture=" + poly.Texture)
                         If poly.Item <> "" Then sw.Write(" Item=" + poly.Item)
+                        If poly.Link <> "" Then sw.Write(" Link=" + poly.Link)
                         sw.WriteLine()
                         indent += 4
                         sw.WriteLine(Space(indent) + "Origin " + poly.Origin.ToT3DString)

@@ -41,6 +41,8 @@ Public Class DrawingTests
         fp.Lock()
         fp.Clear(Color.Black)
         DrawTriangle(fp, New PointF(0, 0), New PointF(4, 0), New PointF(0, 4), Color.Red, Color.Lime, Color.Blue)
+        ' Vertices in a line, as when a polygon has a vertex on an edge, cover no area.
+        DrawTriangle(fp, New PointF(0, 0), New PointF(2, 0), New PointF(4, 0), Color.Blue, Color.Blue, Color.Blue)
         fp.Unlock(True)
 
         Assert.Equal(Color.Red.ToArgb(), bmp.GetPixel(0, 0).ToArgb())

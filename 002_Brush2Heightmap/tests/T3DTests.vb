@@ -61,6 +61,7 @@ Public Class T3DTests
         Assert.Equal({New Vector(1, 2, 3), New Vector(0, 0, -1), New Vector(1, 0, 0), New Vector(0, 1, 0)}, {poly.Origin, poly.Normal, poly.TextureU, poly.TextureV})
         Assert.Equal({4S, -8S}, {poly.UPan, poly.VPan})
         Assert.Equal({New Vector(-128, 64, 0.5)}, poly.VertList)
+        Assert.Empty(T3D.FromString("").ActorList)
     End Sub
 
     <Fact>

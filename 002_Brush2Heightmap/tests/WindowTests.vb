@@ -119,6 +119,12 @@ Public Class WindowTests
         Assert.Equal(Rows(Color.White, Color.White, Color.White, Color.White), Pixels(window.pbVisMap.Image))
         Dim rock = Color.FromArgb(0, 0, 128), grass = Color.FromArgb(0, 128, 0)
         Assert.Equal(Rows(rock, rock, grass, grass), Pixels(window.pbTexMap.Image))
+
+        ' The flat Floor has an empty height range, which gives the bottom of the range.
+        window.ShowForBrush(T3D.FromFile(T3DTests.LevelPath).FindActor("Floor"))
+        window.btnRender.PerformClick()
+        Assert.Equal(Enumerable.Repeat(Color.Black.ToArgb(), 4), Pixels(window.pbHeightMap.Image))
+        Assert.Equal(Enumerable.Repeat(Color.White.ToArgb(), 4), Pixels(window.pbVisMap.Image))
     End Sub
 
     <Fact>
@@ -138,6 +144,15 @@ Public Class WindowTests
 
     <Fact>
     Public Sub SaveWritesEachTabsMapAsPng()
+        ' Before a render there is no map to save.
+        Dim blank As New BrushToHeightmap()
+        blank.SaveBmpDlg.InitialDirectory = dir
+        blank.Show()
+        Dim early = Path.Combine(dir, "maps", "early.png")
+        Answer(early)
+        blank.btnSaveHeightmap.PerformClick()
+        Assert.False(File.Exists(early))
+
         Dim window = RenderRamp()
         Dim saved = Function(page As TabPage, save As Button) As Integer()
                         window.TabControl1.SelectedTab = page
