@@ -34,8 +34,10 @@ namespace useless
         {
             if (OpenBmpDlg.ShowDialog() == DialogResult.OK)
             {
+                Bitmap previous = inputBmp;
                 inputBmp = new Bitmap(OpenBmpDlg.FileName);
                 BmpBox.Image = inputBmp;
+                if (previous != null) previous.Dispose();
             }
         }
 
