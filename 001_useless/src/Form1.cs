@@ -1,5 +1,3 @@
-using Microsoft.VisualBasic;
-using Microsoft.VisualBasic.CompilerServices;
 using System;
 using System.Drawing;
 using System.IO;
@@ -21,7 +19,7 @@ namespace useless
         /// </summary>
         public int VertNum<T>(T[,] map, int x, int y)
         {
-            return (1 + ((y*map.GetLength(0) ) ) ) + x;
+            return 1 + y * map.GetLength(0) + x;
         }
         public string DoubleToString(double num)
         {
@@ -56,16 +54,12 @@ namespace useless
                     double repeatX = Convert.ToDouble(nuTex_U.Value);
                     double repeatY = Convert.ToDouble(nuTex_V.Value);
                     //create map
-                    double[,] map = new double[bmp.Width - 1 + 1, bmp.Height - 1 + 1];
+                    double[,] map = new double[bmp.Width, bmp.Height];
                     bmp.Lock();
+                    for (int j = 0; j < bmp.Height; j++)
                     {
-                        int loopTo = bmp.Height - 1;
-                        for (int j = 0; j <= loopTo; j++)
-                        {
-                            int loopTo1 = bmp.Width - 1;
-                            for (int i = 0; i <= loopTo1; i++)
-                                map[i, j] = GetUsedColor(bmp.GetPixel(i, j));
-                        }
+                        for (int i = 0; i < bmp.Width; i++)
+                            map[i, j] = GetUsedColor(bmp.GetPixel(i, j));
                     }
 
                     // Pixels are read into map before the file is opened, so the lock is released
@@ -75,45 +69,29 @@ namespace useless
                     using (var sw = new StreamWriter(SaveObjDlg.FileName))
                     {
                         // A leading '#' makes this line an OBJ comment recording the grid size.
-                        sw.WriteLine("#" + Conversions.ToString(map.GetLength(0)) + "x" + Conversions.ToString(map.GetLength(1)));
+                        sw.WriteLine("#" + map.GetLength(0) + "x" + map.GetLength(1));
+                        for (int j = 0; j <= map.GetUpperBound(1); j++)
                         {
-                            var loopTo2 = map.GetUpperBound(1);
-                            for (int j = 0; j <= loopTo2; j++)
-                            {
-                                var loopTo3 = map.GetUpperBound(0);
-                                for (int i = 0; i <= loopTo3; i++)
-                                    sw.WriteLine("v " + DoubleToString(i * scaleX) + " " + DoubleToString(map[i, j] * scaleZ) + " " + DoubleToString(j * scaleY));
-                            }
+                            for (int i = 0; i <= map.GetUpperBound(0); i++)
+                                sw.WriteLine("v " + DoubleToString(i * scaleX) + " " + DoubleToString(map[i, j] * scaleZ) + " " + DoubleToString(j * scaleY));
                         }
 
+                        for (int j = 0; j <= map.GetUpperBound(1); j++)
                         {
-                            var loopTo4 = map.GetUpperBound(1);
-                            for (int j = 0; j <= loopTo4; j++)
-                            {
-                                var loopTo5 = map.GetUpperBound(0);
-                                for (int i = 0; i <= loopTo5; i++)
-                                    sw.WriteLine("vt " + DoubleToString((double)i / (double)map.GetUpperBound(0) * repeatX) + " " + DoubleToString((double)j / (double)map.GetUpperBound(1) * repeatY));
-                            }
+                            for (int i = 0; i <= map.GetUpperBound(0); i++)
+                                sw.WriteLine("vt " + DoubleToString((double)i / map.GetUpperBound(0) * repeatX) + " " + DoubleToString((double)j / map.GetUpperBound(1) * repeatY));
                         }
 
+                        // Faces span two rows and two columns, so the last row and column only
+                        // close quads and start none.
+                        for (int j = 0; j <= map.GetUpperBound(1) - 1; j++)
                         {
-                            // Faces span two rows and two columns, so the last row and column only
-                            // close quads and start none.
-                            var loopTo6 = map.GetUpperBound(1) - 1;
-                            for (int j = 0; j <= loopTo6; j++)
+                            for (int i = 0; i <= map.GetUpperBound(0) - 1; i++)
                             {
-                                var loopTo7 = map.GetUpperBound(0) - 1;
-                                for (int i = 0; i <= loopTo7; i++)
-                                {
-                                    // With holes on, a quad whose top-left sample is exactly zero
-                                    // is skipped; its vertices are still written, so indices stay
-                                    // aligned.
-                                    if (cbHoles.Checked && map[i, j] == 0.0)
-                                    {
-                                    }
-                                    else
-                                        sw.WriteLine("f " + Conversions.ToString(VertNum(map, i, (j + 1))) + "/" + Conversions.ToString(VertNum(map, i, (j + 1))) + " " + Conversions.ToString(VertNum(map, i + 1, j + 1)) + "/" + Conversions.ToString(VertNum(map, i + 1, j + 1)) + " " + Conversions.ToString(VertNum(map, i + 1, (j))) + "/" + Conversions.ToString(VertNum(map, i + 1, (j))) + " " + Conversions.ToString(VertNum(map, i, j)) + "/" + Conversions.ToString(VertNum(map, i, j)) + " ");
-                                }
+                                // With holes on, a quad whose top-left sample is exactly zero is
+                                // skipped; its vertices are still written, so indices stay aligned.
+                                if (!(cbHoles.Checked && map[i, j] == 0.0))
+                                    sw.WriteLine("f " + VertNum(map, i, j + 1) + "/" + VertNum(map, i, j + 1) + " " + VertNum(map, i + 1, j + 1) + "/" + VertNum(map, i + 1, j + 1) + " " + VertNum(map, i + 1, j) + "/" + VertNum(map, i + 1, j) + " " + VertNum(map, i, j) + "/" + VertNum(map, i, j) + " ");
                             }
                         }
                     }
@@ -125,7 +103,7 @@ namespace useless
         public double GetUsedColor(Color col)
         {
             if (rbCol_Avg.Checked)
-                return (col.R + col.G + (double)col.B) / 3.0;
+                return (col.R + col.G + col.B) / 3.0;
             else if (rbCol_R.Checked)
                 return col.R;
             else if (rbCol_G.Checked)
