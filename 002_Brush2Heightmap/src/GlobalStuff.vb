@@ -158,11 +158,10 @@ Public Module GlobalStuff
             ' through late binding into that box, so Me is never changed, and Return unboxes the
             ' result. This relies on Option Strict Off.
             Dim tempVector As Object = Me.MemberwiseClone()
-            ' Angles use 65536 units per full turn, so 16384 gives π/2 (90 degrees). yawTurn comes
-            ' from Pitch and pitchTurn comes from Yaw.
-            Dim yawTurn As Double = r.Pitch / CType(65536, Double) * 2 * Math.PI
-            Dim pitchTurn As Double = r.Yaw / CType(65536, Double) * 2 * Math.PI
-            Dim rollTurn As Double = r.Roll / CType(65536, Double) * 2 * Math.PI
+            ' Angles use 65536 units per full turn, so 16384 gives π/2 (90 degrees).
+            Dim pitchTurn As Double = r.Pitch / 65536 * 2 * Math.PI
+            Dim yawTurn As Double = r.Yaw / 65536 * 2 * Math.PI
+            Dim rollTurn As Double = r.Roll / 65536 * 2 * Math.PI
             Dim mag As Double, theta As Double
 
             ' Rotates in the Y-Z plane by -rollTurn first. The three plane steps must keep this
@@ -172,17 +171,17 @@ Public Module GlobalStuff
             theta = theta - rollTurn
             tempVector.Y = Math.Cos(theta) * mag
             tempVector.Z = Math.Sin(theta) * mag
-            ' Rotates in the X-Z plane by +yawTurn, using the result of the roll step.
+            ' Rotates in the X-Z plane by +pitchTurn, using the result of the roll step.
             mag = Math.Sqrt(tempVector.X ^ 2 + tempVector.Z ^ 2)
             theta = Math.Atan2(tempVector.Z, tempVector.X)
-            theta += yawTurn
+            theta += pitchTurn
             tempVector.X = Math.Cos(theta) * mag
             tempVector.Z = Math.Sin(theta) * mag
             ' Atan2(X, Y) measures the angle from the Y axis, which is why Sin goes to X and Cos
             ' goes to Y below.
             mag = Math.Sqrt(tempVector.Y ^ 2 + tempVector.X ^ 2)
             theta = Math.Atan2(tempVector.X, tempVector.Y)
-            theta -= pitchTurn
+            theta -= yawTurn
             tempVector.Y = Math.Cos(theta) * mag
             tempVector.X = Math.Sin(theta) * mag
             Return tempVector
@@ -200,7 +199,7 @@ Public Module GlobalStuff
         ''' "1.500000,-2.000000,0.000000".
         ''' </summary>
         Public Function ToT3DString() As String
-            Return NumToStr((Me.X)) + "," + NumToStr((Me.Y)) + "," + NumToStr((Me.Z))
+            Return NumToStr(Me.X) + "," + NumToStr(Me.Y) + "," + NumToStr(Me.Z)
         End Function
     End Structure
 
