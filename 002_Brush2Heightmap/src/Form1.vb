@@ -1,12 +1,12 @@
 Public Class Form1
     Private curT3D As GlobalStuff.T3D
-    Private Sub FromFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenFileToolStripMenuItem.Click
+    Private Sub OpenFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenFileToolStripMenuItem.Click
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             curT3D = GlobalStuff.T3D.FromFile(OpenFileDialog1.FileName)
             RefreshActorList()
         End If
     End Sub
-    Private Sub FromClipboardToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenClipboardToolStripMenuItem.Click
+    Private Sub OpenClipboardToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenClipboardToolStripMenuItem.Click
         curT3D = GlobalStuff.T3D.FromString(My.Computer.Clipboard.GetText())
         RefreshActorList()
     End Sub
@@ -30,7 +30,7 @@ Public Class Form1
         lbBrushes.EndUpdate()
     End Sub
 
-    Private Sub BrushToHeightmapToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCreateHeightmap.Click
+    Private Sub btnCreateHeightmap_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCreateHeightmap.Click
         If lbBrushes.SelectedItems.Count = 1 Then
             ' The list box holds only names, so the actor is looked up again by name.
             BrushToHeightmap.ShowForBrush(curT3D.ActorList.Find(Function(x) x.Name = lbBrushes.SelectedItem))
