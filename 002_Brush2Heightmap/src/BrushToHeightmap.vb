@@ -1,5 +1,4 @@
 Imports System.Collections.Generic
-Imports GlobalStuff
 
 Public Class BrushToHeightmap
     Dim brush As Actor
