@@ -15,8 +15,9 @@ Public Class WindowTests
     Private answerPath As String
 
     Public Sub New()
-        ' The dialogs open in dir, which never holds an image: Mono's file dialog can deadlock when
-        ' it closes while it is still drawing thumbnails of the images in the folder it shows.
+        ' The dialogs open in dir, or after a save in maps, and neither holds an image while one
+        ' shows: Mono's file dialog can deadlock when it closes while it is still drawing
+        ' thumbnails of the images in the folder it shows.
         Directory.CreateDirectory(Path.Combine(dir, "maps"))
     End Sub
 
@@ -159,10 +160,13 @@ Public Class WindowTests
                         Dim png = Path.Combine(dir, "maps", page.Name & ".png")
                         Answer(png)
                         save.PerformClick()
+                        Dim written As Integer()
                         Using img = Image.FromFile(png)
                             Assert.Equal(Imaging.ImageFormat.Png.Guid, img.RawFormat.Guid)
-                            Return Pixels(img)
+                            written = Pixels(img)
                         End Using
+                        File.Delete(png)
+                        Return written
                     End Function
 
         Assert.Equal(Pixels(window.pbHeightMap.Image), saved(window.TabPage1, window.btnSaveHeightmap))
